@@ -1,0 +1,21 @@
+''' <summary>
+''' The current combatant is saved before finishing, so undo can restart and set it back.
+''' </summary>
+Public Class CommFinishEncounter
+    Inherits UndoableCommand
+
+    Private _combatTable As CombatTable
+    Private previos As Combatant
+
+    Public Overrides Sub Execute()
+        previos = _combatTable.getCurrent()
+        _combatTable.finishEncounter()
+        MyBase.Execute()
+    End Sub
+
+    Public Overrides Sub Unexecute()
+        _combatTable.startEncounter()
+        _combatTable.setCurrent(previos)
+        MyBase.Unexecute()
+    End Sub
+End Class

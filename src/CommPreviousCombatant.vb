@@ -1,0 +1,18 @@
+''' <summary>
+''' Undo steps forward once, the mirror of CommNextCombatant.
+''' </summary>
+Public Class CommPreviousCombatant
+    Inherits UndoableCommand
+
+    Private _combatTable As CombatTable
+
+    Public Overrides Sub Execute()
+        _combatTable.previousCombatant()
+        MyBase.Execute()
+    End Sub
+
+    Public Overrides Sub Unexecute()
+        _combatTable.nextCombatant()
+        MyBase.Unexecute()
+    End Sub
+End Class

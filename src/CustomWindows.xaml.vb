@@ -1,0 +1,70 @@
+Imports System.Windows
+Imports System.Windows.Input
+
+Public Class InitiativeSet
+    Dim combatants As CombatTable
+
+    Private Sub Command_Execute(d As Object, e As ExecutedRoutedEventArgs)
+        Dim newVal As Single
+        Dim C As Combatant
+        Dim ret As CommUpdateCombatant
+        Dim index As Integer
+
+        newVal = App.getFloatFromString(initBox.Text)
+        C = listBox1.SelectedItem()
+        ret = New CommUpdateCombatant(C, CombatantAttributes.initiative, newVal)
+        ret.Execute()
+        index = combatants.IndexOf(C)
+        ' Move to the next combatant and clear the box; after the last one (index Count-1) the
+        ' dialog closes.
+        If index < combatants.Count - 1 Then
+            listBox1.SelectedItem = combatants.Item(index + 1)
+            initBox.Text = ""
+        Else
+            Me.Close()
+        End If
+    End Sub
+End Class
+
+Public Class NewCombatant
+    Private combatants As CombatTable
+    Private edit As Combatant
+    Private funky As Boolean = False
+
+    Public Sub New(ByVal combatants As CombatTable)
+        Me.combatants = combatants
+        InitializeComponent()
+        textBlock15.Focus()
+        edit = Nothing
+    End Sub
+
+    Private Sub Command_Execute(d As Object, e As ExecutedRoutedEventArgs)
+        Dim ret As CommAddCombatant = Nothing
+        Dim reposition As CommRepositionCombatant
+        Dim created As Combatant
+        Dim islast As Boolean
+        Dim index As Integer = 0
+        created = New Combatant(textBlock15.Text, "", textBlock21.Text, textBlock22.Text, textBlock19.Text, textBlock20.Text, _
+           textBlock21.Text, textBlock22.Text, _
+           textBlock23.Text, textBlock26.Text, textBlock27.Text, textBlock28.Text, textBox1.Text, textBox2.Text, IsNpcCheckBox.IsChecked)
+        ' With no combatant being edited, the entry is only added as new.
+        islast = (edit Is Nothing)
+        If Not islast Then
+            ' Read the position before the remove runs: once edit is taken out of the table,
+            ' its index can no longer be looked up.
+            index = combatants.IndexOf(edit)
+            Dim remove As New CommRemoveCombatant(combatants, edit)
+            remove.Execute()
+            ret = New CommAddCombatant(combatants, created)
+            ret.Execute()
+            ' The offset counts back from the table size after re-adding, e.g. edit at index 2
+            ' among five entries gives -3.
+            reposition = New CommRepositionCombatant(combatants, created, index - combatants.Count)
+            reposition.Execute()
+        Else
+            ret = New CommAddCombatant(combatants, created)
+            ret.Execute()
+        End If
+        Me.Close()
+    End Sub
+End Class
