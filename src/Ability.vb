@@ -22,8 +22,8 @@ Public Class Ability
 
     Public ReadOnly Property Modifier As Integer
         Get
-            ' Integer division truncates toward zero: a score of 15 gives 2, and 9 gives 0.
-            Return (_value - 10) \ 2
+            ' Rounded down, as the game's rule: a score of 15 gives 2, and 9 gives -1.
+            Return Math.Floor((_value - 10) / 2)
         End Get
     End Property
 End Class

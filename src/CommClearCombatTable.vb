@@ -4,6 +4,10 @@ Public Class CommClearCombatTable
     Private _combatTable As CombatTable
     Private oldCombatants As IEnumerable(Of Combatant)
 
+    Public Sub New(ByVal combatTable As CombatTable)
+        _combatTable = combatTable
+    End Sub
+
     Public Overrides Sub Execute()
 
         ' A snapshot is taken before clearing, so undo still has the combatants.

@@ -7,6 +7,10 @@ Public Class CommFinishEncounter
     Private _combatTable As CombatTable
     Private previos As Combatant
 
+    Public Sub New(ByVal combatTable As CombatTable)
+        _combatTable = combatTable
+    End Sub
+
     Public Overrides Sub Execute()
         previos = _combatTable.getCurrent()
         _combatTable.finishEncounter()

@@ -6,6 +6,10 @@ Public Class CommPreviousCombatant
 
     Private _combatTable As CombatTable
 
+    Public Sub New(ByVal combatTable As CombatTable)
+        _combatTable = combatTable
+    End Sub
+
     Public Overrides Sub Execute()
         _combatTable.previousCombatant()
         MyBase.Execute()

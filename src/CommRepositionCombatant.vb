@@ -8,6 +8,16 @@ Public Class CommRepositionCombatant
     Private _combatant As Combatant
     Private fromIndex, toIndex As Integer
 
+    ''' <summary>
+    ''' The offset counts back from the table size: -1 is the last slot.
+    ''' </summary>
+    Public Sub New(ByVal combatTable As CombatTable, ByVal combatant As Combatant, ByVal offset As Integer)
+        _combatTable = combatTable
+        _combatant = combatant
+        fromIndex = combatTable.IndexOf(combatant)
+        toIndex = combatTable.Count + offset
+    End Sub
+
     Public Overrides Sub Execute()
         ' Runs only if the target index is inside the table and there are at least two combatants;
         ' otherwise nothing is recorded.

@@ -8,6 +8,12 @@ Public Class CommUpdateCombatant
     Private newValue, oldValue As Object
     Private _attribute As CombatantAttributes
 
+    Public Sub New(ByVal combatant As Combatant, ByVal attribute As CombatantAttributes, ByVal newValue As Object)
+        _combatant = combatant
+        _attribute = attribute
+        Me.newValue = newValue
+    End Sub
+
     Public Overrides Sub Execute()
         ' The old value is read at execution time, so undo restores whatever was current just
         ' before this change.
