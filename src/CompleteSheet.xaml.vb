@@ -3,7 +3,7 @@ Public Class CompleteSheet
 
     Private Sub button5_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
         Dim temp As Combatant
-        ' The Combatant being shown is read from the canvas's DataContext, which the list bindings
+        ' The Combatant being shown is read from the panel's DataContext, which the list bindings
         ' also use.
         temp = grid1.DataContext
         temp.setSkillRank(eSkills.Listen, temp.getSkillRank(eSkills.Listen))
@@ -64,9 +64,10 @@ Public Class CompleteSheet
 
     Private Sub listBox2_MouseRightButtonDown(ByVal sender As System.Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
         Dim edititem As New newItem
-        Dim temp As Combatant
-        temp = grid1.DataContext
-        edititem.Item = temp.Items(listBox2.SelectedIndex)
+        ' The row's handler runs before the ListBox selects the row, so the item is taken from the
+        ' clicked row itself.
+        edititem.Item = CType(sender, FrameworkElement).DataContext
         edititem.ShowDialog()
+        listBox2.Items.Refresh()
     End Sub
 End Class

@@ -4,6 +4,17 @@ Imports System.Windows.Input
 Public Class InitiativeSet
     Dim combatants As CombatTable
 
+    ''' <summary>
+    ''' Starts at the first combatant, so the table must not be empty.
+    ''' </summary>
+    Public Sub New(ByVal combatants As CombatTable)
+        Me.combatants = combatants
+        InitializeComponent()
+        DataContext = combatants
+        listBox1.SelectedIndex = 0
+        initBox.Focus()
+    End Sub
+
     Private Sub Command_Execute(d As Object, e As ExecutedRoutedEventArgs)
         Dim newVal As Single
         Dim C As Combatant
@@ -36,6 +47,26 @@ Public Class NewCombatant
         InitializeComponent()
         textBlock15.Focus()
         edit = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' Fills the boxes from edit, the inverse of the mapping Command_Execute uses.
+    ''' </summary>
+    Public Sub New(ByVal combatants As CombatTable, ByVal edit As Combatant)
+        Me.New(combatants)
+        Me.edit = edit
+        textBlock15.Text = edit.CName
+        textBlock19.Text = edit.AC
+        textBlock20.Text = edit.AB
+        textBlock21.Text = edit.MaxHP
+        textBlock22.Text = edit.InitMod
+        textBlock23.Text = edit.Fort
+        textBlock26.Text = edit.Refl
+        textBlock27.Text = edit.Will
+        textBlock28.Text = edit.XP
+        textBox1.Text = edit.Gold
+        textBox2.Text = edit.Notes
+        IsNpcCheckBox.IsChecked = edit.IsNPC
     End Sub
 
     Private Sub Command_Execute(d As Object, e As ExecutedRoutedEventArgs)

@@ -7,9 +7,10 @@ Imports System.Windows.Markup
 ''' </summary>
 Public Class Table
     ''' <summary>
-    ''' Shared by every handler and passed unchanged to SetImage along with each file name.
+    ''' Shared by every handler and passed unchanged to SetImage along with each file name: the
+    ''' folder Tables beside the program.
     ''' </summary>
-    Private path As String
+    Private path As String = IO.Path.Combine(AppContext.BaseDirectory, "Tables")
     Private Sub table_action_Click(sender As Object, e As RoutedEventArgs)
         ' A new viewer is built on every click, so clicking the same button twice opens two
         ' independent windows.
