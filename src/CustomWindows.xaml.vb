@@ -81,6 +81,19 @@ Public Class NewCombatant
         ' With no combatant being edited, the entry is only added as new.
         islast = (edit Is Nothing)
         If Not islast Then
+            ' The boxes hold only the maximum hit points and the initiative modifier, so an edit keeps
+            ' the current hit points, the rolled initiative and what the sheet holds.
+            created.PName = edit.PName
+            created.HP = edit.HP
+            created.Initiative = edit.Initiative
+            created.Feats = edit.Feats
+            created.Items = edit.Items
+            For i = 0 To edit.Abilities.Length - 1
+                created.Abilities(i).Value = edit.Abilities(i).Value
+            Next
+            For i = 0 To edit.Skills.Length - 1
+                created.Skills(i).SkillRank = edit.Skills(i).SkillRank
+            Next
             ' Read the position before the remove runs: once edit is taken out of the table,
             ' its index can no longer be looked up.
             index = combatants.IndexOf(edit)
