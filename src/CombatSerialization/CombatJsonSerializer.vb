@@ -16,7 +16,7 @@ Class CombatJsonSerializer
 
     Public Shared Sub ImportCombatants(table As CombatTable, json As String)
         ' The top-level JSON must be an array, or parsing throws and nothing is added.
-        Dim entries = CType(JArray.Parse(json), JArray)
+        Dim entries = JArray.Parse(json)
         For Each entry In entries.Children()
             ' Each element must be a JSON object; any other token throws here.
             Dim entryObject = DirectCast(entry, JObject)
@@ -46,8 +46,7 @@ Class CombatJsonSerializer
         result.MaxHP = CSng(source(ResourceHost.ResourceStrings.lum7kUepC8(314)))
         result.Notes = CStr(source(ResourceHost.ResourceStrings.lum7kUepC8(328)))
         result.PName = CStr(source(ResourceHost.ResourceStrings.lum7kUepC8(342)))
-        Dim reflex As Single = CSng(source(ResourceHost.ResourceStrings.lum7kUepC8(356)))
-        result.Refl = reflex
+        result.Refl = CSng(source(ResourceHost.ResourceStrings.lum7kUepC8(356)))
         result.Will = CSng(source(ResourceHost.ResourceStrings.lum7kUepC8(368)))
         result.XP = CSng(source(ResourceHost.ResourceStrings.lum7kUepC8(380)))
         result.Feats = JsonConvert.DeserializeObject(Of ObservableCollection(Of String))(source(ResourceHost.ResourceStrings.lum7kUepC8(388)).ToString())
