@@ -5,21 +5,21 @@ Public Class CommFinishEncounter
     Inherits UndoableCommand
 
     Private _combatTable As CombatTable
-    Private previos As Combatant
+    Private previous As Combatant
 
     Public Sub New(ByVal combatTable As CombatTable)
         _combatTable = combatTable
     End Sub
 
     Public Overrides Sub Execute()
-        previos = _combatTable.getCurrent()
+        previous = _combatTable.getCurrent()
         _combatTable.finishEncounter()
         MyBase.Execute()
     End Sub
 
     Public Overrides Sub Unexecute()
         _combatTable.startEncounter()
-        _combatTable.setCurrent(previos)
+        _combatTable.setCurrent(previous)
         MyBase.Unexecute()
     End Sub
 End Class
