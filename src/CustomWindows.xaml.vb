@@ -40,7 +40,6 @@ End Class
 Public Class NewCombatant
     Private combatants As CombatTable
     Private edit As Combatant
-    Private funky As Boolean = False
 
     Public Sub New(ByVal combatants As CombatTable)
         Me.combatants = combatants
@@ -73,14 +72,14 @@ Public Class NewCombatant
         Dim ret As CommAddCombatant = Nothing
         Dim reposition As CommRepositionCombatant
         Dim created As Combatant
-        Dim islast As Boolean
+        Dim isNew As Boolean
         Dim index As Integer = 0
         created = New Combatant(textBlock15.Text, "", textBlock21.Text, textBlock22.Text, textBlock19.Text, textBlock20.Text, _
            textBlock21.Text, textBlock22.Text, _
            textBlock23.Text, textBlock26.Text, textBlock27.Text, textBlock28.Text, textBox1.Text, textBox2.Text, IsNpcCheckBox.IsChecked)
         ' With no combatant being edited, the entry is only added as new.
-        islast = (edit Is Nothing)
-        If Not islast Then
+        isNew = (edit Is Nothing)
+        If Not isNew Then
             ' The boxes hold only the maximum hit points and the initiative modifier, so an edit keeps
             ' the current hit points, the rolled initiative and what the sheet holds.
             created.PName = edit.PName
