@@ -44,7 +44,7 @@ Public Class NewCombatant
     Public Sub New(ByVal combatants As CombatTable)
         Me.combatants = combatants
         InitializeComponent()
-        textBlock15.Focus()
+        nameBox.Focus()
         edit = Nothing
     End Sub
 
@@ -54,17 +54,17 @@ Public Class NewCombatant
     Public Sub New(ByVal combatants As CombatTable, ByVal edit As Combatant)
         Me.New(combatants)
         Me.edit = edit
-        textBlock15.Text = edit.CName
-        textBlock19.Text = edit.AC
-        textBlock20.Text = edit.AB
-        textBlock21.Text = edit.MaxHP
-        textBlock22.Text = edit.InitMod
-        textBlock23.Text = edit.Fort
-        textBlock26.Text = edit.Refl
-        textBlock27.Text = edit.Will
-        textBlock28.Text = edit.XP
-        textBox1.Text = edit.Gold
-        textBox2.Text = edit.Notes
+        nameBox.Text = edit.CName
+        acBox.Text = edit.AC
+        attackBonusBox.Text = edit.AB
+        hitPointsBox.Text = edit.MaxHP
+        initModBox.Text = edit.InitMod
+        fortitudeBox.Text = edit.Fort
+        reflexBox.Text = edit.Refl
+        willBox.Text = edit.Will
+        xpBox.Text = edit.XP
+        goldBox.Text = edit.Gold
+        notesBox.Text = edit.Notes
         IsNpcCheckBox.IsChecked = edit.IsNPC
     End Sub
 
@@ -74,9 +74,9 @@ Public Class NewCombatant
         Dim created As Combatant
         Dim isNew As Boolean
         Dim index As Integer = 0
-        created = New Combatant(textBlock15.Text, "", textBlock21.Text, textBlock22.Text, textBlock19.Text, textBlock20.Text, _
-           textBlock21.Text, textBlock22.Text, _
-           textBlock23.Text, textBlock26.Text, textBlock27.Text, textBlock28.Text, textBox1.Text, textBox2.Text, IsNpcCheckBox.IsChecked)
+        created = New Combatant(nameBox.Text, "", hitPointsBox.Text, initModBox.Text, acBox.Text, attackBonusBox.Text, _
+           hitPointsBox.Text, initModBox.Text, _
+           fortitudeBox.Text, reflexBox.Text, willBox.Text, xpBox.Text, goldBox.Text, notesBox.Text, IsNpcCheckBox.IsChecked)
         ' With no combatant being edited, the entry is only added as new.
         isNew = (edit Is Nothing)
         If Not isNew Then
