@@ -25,8 +25,7 @@ Public Class Table
     Private Sub table_adiSpells_Click(sender As Object, e As RoutedEventArgs)
         Dim speclPop As New TableViewer()
         speclPop.SetImage(path, “ADDITIONAL SPELLS.jpg”)
-        ' VB identifiers ignore case, so Speclpop is the same variable as speclPop.
-        Speclpop.Show()
+        speclPop.Show()
     End Sub
 
     Private Sub table_walls_Click(sender As Object, e As RoutedEventArgs)
