@@ -18,13 +18,13 @@ Public Class InitiativeSet
     Private Sub Command_Execute(d As Object, e As ExecutedRoutedEventArgs)
         Dim newVal As Single
         Dim C As Combatant
-        Dim ret As CommUpdateCombatant
+        Dim update As CommUpdateCombatant
         Dim index As Integer
 
         newVal = App.getFloatFromString(initBox.Text)
         C = listBox1.SelectedItem()
-        ret = New CommUpdateCombatant(C, CombatantAttributes.initiative, newVal)
-        ret.Execute()
+        update = New CommUpdateCombatant(C, CombatantAttributes.initiative, newVal)
+        update.Execute()
         index = combatants.IndexOf(C)
         ' Move to the next combatant and clear the box; after the last one (index Count-1) the
         ' dialog closes.
@@ -69,7 +69,7 @@ Public Class NewCombatant
     End Sub
 
     Private Sub Command_Execute(d As Object, e As ExecutedRoutedEventArgs)
-        Dim ret As CommAddCombatant = Nothing
+        Dim add As CommAddCombatant = Nothing
         Dim reposition As CommRepositionCombatant
         Dim created As Combatant
         Dim isNew As Boolean
@@ -98,15 +98,15 @@ Public Class NewCombatant
             index = combatants.IndexOf(edit)
             Dim remove As New CommRemoveCombatant(combatants, edit)
             remove.Execute()
-            ret = New CommAddCombatant(combatants, created)
-            ret.Execute()
+            add = New CommAddCombatant(combatants, created)
+            add.Execute()
             ' The offset counts back from the table size after re-adding, e.g. edit at index 2
             ' among five entries gives -3.
             reposition = New CommRepositionCombatant(combatants, created, index - combatants.Count)
             reposition.Execute()
         Else
-            ret = New CommAddCombatant(combatants, created)
-            ret.Execute()
+            add = New CommAddCombatant(combatants, created)
+            add.Execute()
         End If
         Me.Close()
     End Sub
